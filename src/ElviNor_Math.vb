@@ -1,0 +1,77 @@
+Imports Autodesk.AutoCAD.Geometry
+Imports System
+
+Public Class ElviNor_Math
+
+#Region "Drücke"
+    Public Shared Function getAngle2D(ByVal Pnt1 As Point3d, ByVal Pnt2 As Point3d) As Double
+        Return getAngle2D(New Point2d(Pnt1.X, Pnt1.Y), New Point2d(Pnt2.X, Pnt2.Y))
+    End Function
+    Public Shared Function getAngle2D(ByVal Pnt1 As Point2d, ByVal Pnt2 As Point2d) As Double
+        Return Pnt1.GetVectorTo(Pnt2).Angle
+    End Function
+
+
+    ''' <summary>
+    ''' Drops corners repeated in plan, so a repeated corner adds no zero-length edge. Z is ignored.
+    ''' </summary>
+    Public Shared Function isPointInside2D(ByVal Pnt As Point3d, ByRef PolygonPnts As Point3dCollection) As Boolean
+        Dim Pnts2d As New Point2dCollection()
+        For Each CPnt As Point3d In PolygonPnts
+            Dim Pnt2d As New Point2d(CPnt.X, CPnt.Y)
+            If Pnts2d.Contains(Pnt2d) = False Then
+                Pnts2d.Add(Pnt2d)
+            Else
+                'ERROR nochmal gleichen Pnt angegeben
+                Debug.Print("")
+            End If
+        Next
+        Dim ThisPnt2d As New Point2d(Pnt.X, Pnt.Y)
+        Return isPointInside2D(ThisPnt2d, Pnts2d)
+    End Function
+
+    ''' <summary>
+    ''' Sums the change in direction from Pnt to each edge's endpoints, closing back to the first
+    ''' point, and reduces the sum into 0..2π.
+    ''' </summary>
+    Public Shared Function isPointInside2D(ByVal Pnt As Point2d, ByRef PolygonPnts As Point2dCollection) As Boolean
+
+        Dim isPointInside As Boolean = False
+
+        Dim summeAngs As Double = 0
+        For i As Integer = 0 To PolygonPnts.Count - 1
+            'Berechnenen ob innen oder außen
+
+            Dim POint1 As Point2d = PolygonPnts(i)
+            Dim Point2 As Point2d
+            If i < PolygonPnts.Count - 1 Then
+                Point2 = PolygonPnts(i + 1)
+            Else
+                Point2 = PolygonPnts(0)
+            End If
+
+            Dim Ang1 As Double = getAngle2D(Pnt, POint1)
+            Dim Ang2 As Double = getAngle2D(Pnt, Point2)
+
+            'Addieren
+            summeAngs += Ang2 - Ang1
+        Next
+
+        While summeAngs > (2 * Math.PI)
+            'größer als 360 Grad
+            summeAngs = summeAngs - (2 * Math.PI)
+        End While
+        While summeAngs < 0
+            'Kleiner als 0
+            summeAngs = summeAngs + (2 * Math.PI)
+        End While
+
+        ' True only when the reduced sum is within 0.00001 of zero.
+        If Math.Abs(summeAngs) < 0.00001 Then
+            'also 0 oder 360 grad -> Punkt ist ausßerhalb
+            isPointInside = True
+        End If
+        Return isPointInside
+    End Function
+#End Region
+End Class
