@@ -113,6 +113,28 @@ Public Class CivilToolsLoad
             End Try
         End Sub
 
+        <CommandMethod("AN_Civil_StyleObjects", CommandFlags.Modal Or CommandFlags.NoPaperSpace Or CommandFlags.Session Or CommandFlags.NoBlockEditor)> _
+        Public Shared Sub AN_Civil_StyleObjects()
+            Dim F As F_AN_Civil_StyleObjects = Nothing
+            Try
+                F = New F_AN_Civil_StyleObjects
+                F.ShowDialog()
+            Catch ex As Exception
+                Try
+                    AN_SendMessage("Unbekannter Fehler" & vbCrLf & ex.Message, True)
+                Catch ex1 As Exception
+                    MsgBox("Unbekannter Fehler" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+                End Try
+            Finally
+                If F IsNot Nothing Then
+                    If F.IsDisposed = False Then
+                        F.Dispose()
+                    End If
+                    F = Nothing
+                End If
+            End Try
+        End Sub
+
 
     End Class
 

@@ -306,6 +306,189 @@ Public Class ElviNor_CivilFunctions
 	End Function
 
 	''' <summary>
+	''' Labels the surface elevation (AN_setDgmHeightLabel) along every sample line of the group,
+	''' at the chosen kinds of points: at offsets 0, ±DistOffset, ±2·DistOffset … from where the
+	''' sample line crosses the alignment, out to its ends (none when DistOffset is 0 or less); at
+	''' its vertices; where it crosses the surface's breaklines in plan. A point within 0.001 of one
+	''' already taken is labelled once, and a point off the surface is reported and skipped. All
+	''' labels go into one transaction, committed at the end. False when the alignment, group,
+	''' surface or block is not found or a label fails.
+	''' </summary>
+	Friend Shared Function AN_getQpLabels(ByVal AchsName As String, ByVal QpLinGruppenName As String, ByVal DgmName As String, _
+			ByVal BlockName As String, ByVal AttName As String, ByVal DecPlaces As Integer, _
+			ByVal LabelOnInterval As Boolean, ByVal DistOffset As Double, _
+			ByVal LabelOnBreaklineIntersections As Boolean, ByVal LabelOnVertizes As Boolean) As Boolean
+		Dim retOK As Boolean = True
+		Dim newTrAct As acTrans = Nothing
+		Dim acDocLock As acApp.DocumentLock = Nothing
+
+		Try
+			Dim AcadDoc As acApp.Document = acDbFuncs.AN_getActiveAcadDoc()
+			Dim CivilDoc As clDoc = AN_getCivilDoc()
+			' The commands run in the session context, so the document is locked for the writes
+			' here, unless a caller already holds a lock.
+			If AcadDoc.LockMode() = acApp.DocumentLockMode.NotLocked Then
+				acDocLock = AcadDoc.LockDocument()
+			End If
+			newTrAct = AcadDoc.TransactionManager.StartTransaction()
+
+			Dim newAchse As clL_Align = AN_getAchse(CivilDoc, newTrAct, AchsName)
+			Dim newQpLinGruppe As clL_SampleLineGroup = Nothing
+			If Not newAchse Is Nothing Then newQpLinGruppe = AN_getQpLinGruppe(newTrAct, newAchse, QpLinGruppenName)
+			Dim newDgm As clL_TinSurf = AN_getDgm(CivilDoc, newTrAct, DgmName)
+			Dim BlTab As acDb.BlockTable = CType(newTrAct.GetObject(AcadDoc.Database.BlockTableId, acDb.OpenMode.ForRead), acDb.BlockTable)
+			Dim BlDef As acDb.BlockTableRecord = Nothing
+			If BlTab.Has(BlockName) Then BlDef = CType(newTrAct.GetObject(BlTab(BlockName), acDb.OpenMode.ForRead), acDb.BlockTableRecord)
+
+			If newAchse Is Nothing Then acDbFuncs.AN_SendMessage("Achse '" & AchsName & "' nicht gefunden", True) : retOK = False
+			If Not newAchse Is Nothing AndAlso newQpLinGruppe Is Nothing Then acDbFuncs.AN_SendMessage("QP-Liniengruppe '" & QpLinGruppenName & "' an Achse '" & AchsName & "' nicht gefunden", True) : retOK = False
+			If newDgm Is Nothing Then acDbFuncs.AN_SendMessage("TIN-DGM '" & DgmName & "' nicht gefunden", True) : retOK = False
+			If BlDef Is Nothing Then acDbFuncs.AN_SendMessage("Block '" & BlockName & "' nicht gefunden", True) : retOK = False
+
+			If retOK Then
+				Dim ModSp As acDb.BlockTableRecord = acDbFuncs.AN_getModelSpace(AcadDoc.Database, newTrAct, acDb.OpenMode.ForWrite)
+
+				Dim Bruchkanten As New List(Of List(Of acGeom.Point2d))
+				For Each BlOp As Autodesk.Civil.Land.DatabaseServices.SurfaceOperationAddBreakline In newDgm.BreaklinesDefinition
+					For Each Bruchkante As Autodesk.Civil.Land.DatabaseServices.SurfaceBreakline In BlOp.BreaklineSet
+						Dim BkPnts As New List(Of acGeom.Point2d)
+						For Each BkPnt As acGeom.Point3d In Bruchkante.Vertices3D
+							BkPnts.Add(New acGeom.Point2d(BkPnt.X, BkPnt.Y))
+						Next
+						Bruchkanten.Add(BkPnts)
+					Next
+				Next
+
+				Dim newQpLinienCol As acDb.DBObjectCollection = AN_getQpLinien(newTrAct, newQpLinGruppe)
+				If Not newQpLinienCol Is Nothing Then
+					For Each newQpLinie As clL_SampleLine In newQpLinienCol
+						Dim QpPnts As New List(Of acGeom.Point2d)
+						For Each QpVertex As Autodesk.Civil.Land.DatabaseServices.SampleLineVertex In newQpLinie.Vertices
+							QpPnts.Add(New acGeom.Point2d(QpVertex.Location.X, QpVertex.Location.Y))
+						Next
+						Dim LabelPnts As New List(Of acGeom.Point2d)
+
+						If LabelOnInterval AndAlso DistOffset > 0 Then
+							' The sample line crosses the alignment at its station, so the offsets are
+							' measured along the sample line from the alignment's point there.
+							Dim Stat As Double = CType(newQpLinie.AcadObject, clLand.AeccSampleLine).Station
+							Dim AchsPnt As acGeom.Point3d = newAchse.BaseCurve.GetPointAtDist(Stat - newAchse.StartingStation)
+							Dim DistAchse As Double = getDistAlong2D(QpPnts, New acGeom.Point2d(AchsPnt.X, AchsPnt.Y))
+							Dim QpLength As Double = 0
+							For cnt As Integer = 0 To QpPnts.Count - 2
+								QpLength += QpPnts(cnt).GetDistanceTo(QpPnts(cnt + 1))
+							Next
+							' The small addition keeps an end that lies a whole number of intervals
+							' away from being lost to rounding.
+							For cnt As Integer = -CInt(Math.Floor(DistAchse / DistOffset + 0.000000001)) To CInt(Math.Floor((QpLength - DistAchse) / DistOffset + 0.000000001))
+								addLabelPnt2D(LabelPnts, getPointAtDist2D(QpPnts, DistAchse + cnt * DistOffset))
+							Next
+						End If
+
+						If LabelOnVertizes Then
+							For Each QpPnt As acGeom.Point2d In QpPnts
+								addLabelPnt2D(LabelPnts, QpPnt)
+							Next
+						End If
+
+						If LabelOnBreaklineIntersections Then
+							For Each BkPnts As List(Of acGeom.Point2d) In Bruchkanten
+								For Each SchnittPnt As acGeom.Point2d In getIntersections2D(QpPnts, BkPnts)
+									addLabelPnt2D(LabelPnts, SchnittPnt)
+								Next
+							Next
+						End If
+
+						For Each LabelPnt As acGeom.Point2d In LabelPnts
+							Try
+								If Not AN_setDgmHeightLabel(newTrAct, ModSp, CType(newDgm, clL_Surf), New acGeom.Point3d(LabelPnt.X, LabelPnt.Y, 0), BlDef, AttName, DecPlaces) Then
+									acDbFuncs.AN_SendMessage("Attribut '" & AttName & "' in Block '" & BlockName & "' nicht gefunden", True)
+									retOK = False
+								End If
+							Catch ex As Exception
+								acDbFuncs.AN_SendMessage("Punkt (" & Format(LabelPnt.X, "0.000") & " / " & Format(LabelPnt.Y, "0.000") & ") der QP-Linie '" & newQpLinie.Name & "' liegt außerhalb des DGMs '" & DgmName & "', übersprungen", True)
+							End Try
+						Next
+					Next
+				End If
+
+				newTrAct.Commit()
+			End If
+		Catch ex As Exception
+			retOK = False
+			acDbFuncs.AN_SendMessage("Fehler bei Erstellung der Höhenbeschriftungen in Funktion 'ElviNor.ElviNor_CivilFunctions.AN_getQpLabels'" & vbCrLf & ex.Message, True)
+		Finally
+			If Not newTrAct Is Nothing Then newTrAct.Dispose() : newTrAct = Nothing
+			If Not acDocLock Is Nothing Then acDocLock.Dispose() : acDocLock = Nothing
+		End Try
+
+		Return retOK
+	End Function
+	''' <summary>
+	''' Adds Pnt unless a point within 0.001 of it is already in the list.
+	''' </summary>
+	Private Shared Sub addLabelPnt2D(ByVal LabelPnts As List(Of acGeom.Point2d), ByVal Pnt As acGeom.Point2d)
+		For Each LabelPnt As acGeom.Point2d In LabelPnts
+			If LabelPnt.GetDistanceTo(Pnt) < 0.001 Then Return
+		Next
+		LabelPnts.Add(Pnt)
+	End Sub
+	''' <summary>
+	''' Length along the polyline through Pnts up to the point on it nearest Pnt.
+	''' </summary>
+	Private Shared Function getDistAlong2D(ByVal Pnts As List(Of acGeom.Point2d), ByVal Pnt As acGeom.Point2d) As Double
+		Dim minAbstand As Double = Double.MaxValue
+		Dim retDist As Double = 0
+		Dim Gelaufen As Double = 0
+		For cnt As Integer = 0 To Pnts.Count - 2
+			Dim Segment As acGeom.Vector2d = Pnts(cnt).GetVectorTo(Pnts(cnt + 1))
+			' Share of the segment up to the foot of the perpendicular, held within the segment.
+			Dim Anteil As Double = 0
+			If Segment.Length > 0 Then Anteil = Math.Max(0, Math.Min(1, Pnts(cnt).GetVectorTo(Pnt).DotProduct(Segment) / (Segment.Length * Segment.Length)))
+			Dim Abstand As Double = (Pnts(cnt) + Segment * Anteil).GetDistanceTo(Pnt)
+			If Abstand < minAbstand Then minAbstand = Abstand : retDist = Gelaufen + Anteil * Segment.Length
+			Gelaufen += Segment.Length
+		Next
+		Return retDist
+	End Function
+	''' <summary>
+	''' The point at length Dist along the polyline through Pnts; past the end, its last point.
+	''' </summary>
+	Private Shared Function getPointAtDist2D(ByVal Pnts As List(Of acGeom.Point2d), ByVal Dist As Double) As acGeom.Point2d
+		Dim Gelaufen As Double = 0
+		For cnt As Integer = 0 To Pnts.Count - 2
+			Dim Segment As acGeom.Vector2d = Pnts(cnt).GetVectorTo(Pnts(cnt + 1))
+			If Segment.Length > 0 AndAlso Dist <= Gelaufen + Segment.Length Then
+				Return Pnts(cnt) + Segment * (Math.Max(0, Dist - Gelaufen) / Segment.Length)
+			End If
+			Gelaufen += Segment.Length
+		Next
+		Return Pnts(Pnts.Count - 1)
+	End Function
+	''' <summary>
+	''' The points where a segment of the one polyline crosses or touches a segment of the other, in
+	''' plan. Parallel segments give none.
+	''' </summary>
+	Private Shared Function getIntersections2D(ByVal PntsA As List(Of acGeom.Point2d), ByVal PntsB As List(Of acGeom.Point2d)) As List(Of acGeom.Point2d)
+		Dim retPnts As New List(Of acGeom.Point2d)
+		For cntA As Integer = 0 To PntsA.Count - 2
+			Dim SegA As acGeom.Vector2d = PntsA(cntA).GetVectorTo(PntsA(cntA + 1))
+			For cntB As Integer = 0 To PntsB.Count - 2
+				Dim SegB As acGeom.Vector2d = PntsB(cntB).GetVectorTo(PntsB(cntB + 1))
+				Dim Nenner As Double = SegA.X * SegB.Y - SegA.Y * SegB.X
+				If Math.Abs(Nenner) < 0.000000001 Then Continue For
+				Dim AB As acGeom.Vector2d = PntsA(cntA).GetVectorTo(PntsB(cntB))
+				Dim AnteilA As Double = (AB.X * SegB.Y - AB.Y * SegB.X) / Nenner
+				Dim AnteilB As Double = (AB.X * SegA.Y - AB.Y * SegA.X) / Nenner
+				If AnteilA >= -0.000000001 AndAlso AnteilA <= 1.000000001 AndAlso AnteilB >= -0.000000001 AndAlso AnteilB <= 1.000000001 Then
+					retPnts.Add(PntsA(cntA) + SegA * AnteilA)
+				End If
+			Next
+		Next
+		Return retPnts
+	End Function
+
+	''' <summary>
 	''' Returns one row per sample line of the group. Returns Nothing when the alignment or group is
 	''' not found, the group has no sample lines, or any step fails.
 	''' </summary>

@@ -8,6 +8,34 @@ Imports acApp = Autodesk.AutoCAD.ApplicationServices.Application
 
 Partial Public Class ElviNor_CivilFunctionsInternal_DgmOffset
 
+    ''' <summary>
+    ''' Builds a DgmFace from every triangle of the surface and appends each face, moved by
+    ''' OffsetDist along its upward normal, to model space in TrAct. Returns the new faces. The
+    ''' shared point registry is cleared first, since a face built twice would throw.
+    ''' </summary>
+    Friend Shared Function AN_getDgmFacesOffseted(ByRef TrAct As AcDb.Transaction, ByRef TinSurf As Autodesk.Civil.Land.DatabaseServices.TinSurface, _
+                                                  ByVal OffsetDist As Double) As AcDb.DBObjectCollection
+        Dim newFaces As New AcDb.DBObjectCollection
+
+        DgmPnt.AllPoints.Clear()
+        Dim CDgmFaces As New List(Of DgmFace)
+        For Each Tri As Autodesk.Civil.Land.DatabaseServices.TinSurfaceTriangle In TinSurf.Triangles
+            Dim Pnt1 As DgmPnt = DgmPnt.addPoint(Tri.Vertex1.Location.X, Tri.Vertex1.Location.Y, Tri.Vertex1.Location.Z)
+            Dim Pnt2 As DgmPnt = DgmPnt.addPoint(Tri.Vertex2.Location.X, Tri.Vertex2.Location.Y, Tri.Vertex2.Location.Z)
+            Dim Pnt3 As DgmPnt = DgmPnt.addPoint(Tri.Vertex3.Location.X, Tri.Vertex3.Location.Y, Tri.Vertex3.Location.Z)
+            CDgmFaces.Add(New DgmFace(Pnt1, Pnt2, Pnt3))
+        Next
+
+        Dim acBlkTblRec As AcDb.BlockTableRecord = ElviNor_AcadFunctions.AN_getModelSpace(TinSurf.Database, TrAct, AcDb.OpenMode.ForWrite)
+        For Each CDgmFace As DgmFace In CDgmFaces
+            Dim NewFace As AcDb.Face = CDgmFace.get3DFaceOffseted(OffsetDist)
+            acBlkTblRec.AppendEntity(NewFace)
+            TrAct.AddNewlyCreatedDBObject(NewFace, True)
+            newFaces.Add(NewFace)
+        Next
+
+        Return newFaces
+    End Function
 
 #Region "OLD"
     ''' <summary>
@@ -173,8 +201,14 @@ Partial Public Class ElviNor_CivilFunctionsInternal_DgmOffset
 #End Region
 
 #Region "CONSTRUCTOR METHODS"
-
-
+        ''' <summary>
+        ''' The key is made from the coordinates, so points at the same place share one key.
+        ''' </summary>
+        Public Sub New(ByVal X As Double, ByVal Y As Double, ByVal Z As Double)
+            pPnt = New Point3d(X, Y, Z)
+            pPntKey = X.ToString("R") & "|" & Y.ToString("R") & "|" & Z.ToString("R")
+            pDgmFaces = New Dictionary(Of String, DgmFace)
+        End Sub
 #End Region
 
 

@@ -224,7 +224,7 @@ Public Class F_AN_Civil_AcQpLabelCreate
         ElseIf Me.CHK_LabelOnInterval.Checked = False AndAlso Me.CHK_LabelOnVertizes.Checked = False AndAlso Me.CHK_LabelOnBreaklineIntersections.Checked = False Then
             AN_SendMessage("keine Beschriftungsoption markiert (angehakt)", True)
 
-        ElseIf Not AN_getQpLabels(Me.COMB_CivilAchsen.Text, Me.COMB_QpLinGruppen.Text, Me.COMB_CivilDGMs.Text, Me.COMB_BlockNames.Text, Me.COMB_AttName_Hoehe.Text, CInt(Val(Me.TXT_AttHoeheDecPlaces.Text)), Me.CHK_LabelOnInterval.Checked, Val(Me.TXT_DistOffset.Text), Me.CHK_LabelOnBreaklineIntersections.Checked, Me.CHK_LabelOnVertizes.Checked) Then
+        ElseIf Not AN_getQpLabels(Me.COMB_CivilAchsen.Text, Me.COMB_QpLinGruppen.Text, Me.COMB_CivilDGMs.Text, Me.COMB_BlockNames.Text, Me.COMB_AttName_Hoehe.Text, CInt(Val(Me.TXT_AttHoeheDecPlaces.Text)), Me.CHK_LabelOnInterval.Checked, Val(Me.TXT_DistOffset.Text.Replace(",", ".")), Me.CHK_LabelOnBreaklineIntersections.Checked, Me.CHK_LabelOnVertizes.Checked) Then
             AN_SendMessage("Fehler bei Erstellung der Labels aufgetreten", True)
 
         Else
