@@ -364,6 +364,7 @@ Partial Class F_AN_Civil_AcQpIntPnts
         '
         'DGV_Points
         '
+        Me.DGV_Points.AllowUserToAddRows = False
         Me.DGV_Points.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)

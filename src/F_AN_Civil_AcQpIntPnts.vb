@@ -287,9 +287,9 @@ Public Class F_AN_Civil_AcQpIntPnts
     '========================================================================================================================
     '
     Private Sub COMB_LaengenSchnitte_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles COMB_LaengenSchnitte.SelectedIndexChanged
-        ' Each combo refreshes only while the other one is enabled, so a placeholder entry is
-        ' never passed to the query.
-        If COMB_QpLinGruppen.Enabled Then fillDgvPoints()
+        ' While the group box is disabled (placeholder), fillDgvPoints only empties the grid, so a
+        ' placeholder group is never passed to the query, and no rows of the previous axis stay.
+        fillDgvPoints()
     End Sub
     '
     '========================================================================================================================
@@ -410,7 +410,7 @@ Public Class F_AN_Civil_AcQpIntPnts
                     strFile += ZeileExport.Cells(1).Value.ToString & mAsciiSep      'Station(String)
                     strFile += ZeileExport.Cells(2).Value.ToString & mAsciiSep      'Rechts(String)
                     strFile += ZeileExport.Cells(3).Value.ToString & mAsciiSep      'Hoch(String)
-                    strFile += ZeileExport.Cells(4).Value.ToString & vbNewLine      'Hoehe(SingleString) + Zeilenumbruch
+                    strFile += CStr(ZeileExport.Cells(4).Value) & vbNewLine      'Hoehe(SingleString) + Zeilenumbruch
                 End If
                 '
             Next ZeileExport
