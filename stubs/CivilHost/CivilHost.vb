@@ -62,21 +62,31 @@ Public Module CivilHost
     End Sub
 
     ''' <summary>
-    ''' Runs the named command in the active document. Returns the block references it added to
-    ''' model space, one a line ("NAME at (x, y, z): TAG=value ..."), or Nothing for an unknown name.
+    ''' Runs the named command in the active document. Returns what it added to model space (see
+    ''' Added), or Nothing for an unknown name.
     ''' </summary>
     Public Function RunCommand(ByVal Name As String) As List(Of String)
         Dim Command As MethodInfo = Nothing
         If Not Commands.TryGetValue(Name, Command) Then Return Nothing
+        Return Added(Sub()
+                         Try
+                             Command.Invoke(If(Command.IsStatic, Nothing, Activator.CreateInstance(Command.DeclaringType)), Nothing)
+                         Catch ex As TargetInvocationException
+                             Console.Write(vbLf & "Befehl " & Name & " abgebrochen: " & ex.InnerException.Message)
+                         End Try
+                     End Sub)
+    End Function
+
+    ''' <summary>
+    ''' Runs the action; returns the block references that it added to the active document's model
+    ''' space, one a line: "NAME at (x, y, z): TAG=value ...".
+    ''' </summary>
+    Public Function Added(ByVal Action As Action) As List(Of String)
         Dim Doc As Document = Application.DocumentManager.MdiActiveDocument
         Dim Before As List(Of ObjectId) = ModelSpaceIds(Doc)
-        Try
-            Command.Invoke(If(Command.IsStatic, Nothing, Activator.CreateInstance(Command.DeclaringType)), Nothing)
-        Catch ex As TargetInvocationException
-            Console.Write(vbLf & "Befehl " & Name & " abgebrochen: " & ex.InnerException.Message)
-        End Try
+        Action()
 
-        Dim Added As New List(Of String)
+        Dim Lines As New List(Of String)
         Using Tr As Transaction = Doc.TransactionManager.StartTransaction()
             For Each Id As ObjectId In ModelSpaceIds(Doc).Except(Before)
                 Dim BlRef As BlockReference = TryCast(Tr.GetObject(Id, OpenMode.ForRead), BlockReference)
@@ -86,10 +96,10 @@ Public Module CivilHost
                     Dim AttRef As AttributeReference = CType(Tr.GetObject(AttId, OpenMode.ForRead), AttributeReference)
                     Line &= " " & AttRef.Tag & "=" & AttRef.TextString
                 Next
-                Added.Add(Line)
+                Lines.Add(Line)
             Next
         End Using
-        Return Added
+        Return Lines
     End Function
 
     Private Function ModelSpaceIds(ByVal Doc As Document) As List(Of ObjectId)
