@@ -46,9 +46,6 @@ Namespace Autodesk.Civil.DatabaseServices
                 Return "AECC_" & Me.GetType.Name.ToUpper
             End Get
         End Property
-        Friend Overrides Function GetPoints() As List(Of Point3d)
-            Return New List(Of Point3d)
-        End Function
     End Class
 
 End Namespace

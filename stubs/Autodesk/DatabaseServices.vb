@@ -215,7 +215,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Property Color As Colors.Color
         Friend MustOverride ReadOnly Property DxfName As String
         ''' <summary>The points that define the entity; its extents are theirs.</summary>
-        Friend MustOverride Function GetPoints() As List(Of Point3d)
+        Friend Overridable Function GetPoints() As List(Of Point3d)
+            Return New List(Of Point3d)
+        End Function
 
         Public ReadOnly Property GeometricExtents As Extents3d
             Get
@@ -491,9 +493,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return "ATTDEF"
             End Get
         End Property
-        Friend Overrides Function GetPoints() As List(Of Point3d)
-            Return New List(Of Point3d) From {Position}
-        End Function
     End Class
 
     Public Class AttributeReference
@@ -513,9 +512,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return "ATTRIB"
             End Get
         End Property
-        Friend Overrides Function GetPoints() As List(Of Point3d)
-            Return New List(Of Point3d) From {Position}
-        End Function
     End Class
 
     Public Class AttributeCollection
@@ -570,9 +566,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return "INSERT"
             End Get
         End Property
-        Friend Overrides Function GetPoints() As List(Of Point3d)
-            Return New List(Of Point3d) From {Position}
-        End Function
     End Class
 
 End Namespace

@@ -22,19 +22,13 @@ Namespace Autodesk.AutoCAD.Runtime
     <AttributeUsage(AttributeTargets.Method)> Public NotInheritable Class CommandMethodAttribute
         Inherits Attribute
         Private ReadOnly pGlobalName As String
-        Private ReadOnly pFlags As CommandFlags
 
         Public Sub New(ByVal GlobalName As String, ByVal Flags As CommandFlags)
-            pGlobalName = GlobalName : pFlags = Flags
+            pGlobalName = GlobalName
         End Sub
         Public ReadOnly Property GlobalName As String
             Get
                 Return pGlobalName
-            End Get
-        End Property
-        Public ReadOnly Property Flags As CommandFlags
-            Get
-                Return pFlags
             End Get
         End Property
     End Class
@@ -59,11 +53,6 @@ Namespace Autodesk.AutoCAD.Colors
         Public Shared Function FromColorIndex(ByVal Method As ColorMethod, ByVal Index As Short) As Color
             Return New Color(Index)
         End Function
-        Public ReadOnly Property ColorIndex As Short
-            Get
-                Return pIndex
-            End Get
-        End Property
         Public Overrides Function ToString() As String
             Return pIndex.ToString()
         End Function
@@ -169,11 +158,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         Friend Sub New(ByVal Ids As ObjectId())
             pIds = Ids
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return pIds.Length
-            End Get
-        End Property
         Public Function GetObjectIds() As ObjectId()
             Return pIds
         End Function
