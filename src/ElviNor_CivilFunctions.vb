@@ -685,9 +685,11 @@ Public Class ElviNor_CivilFunctions
 
 		'DGM überprüfen
 		Dim checkDGM As clL_Surf = Nothing
+		' The surface is read in this transaction, which stays open until its COM object is taken.
+		Dim DgmTrAct As acTrans = AcadDoc.TransactionManager.StartTransaction()
 		If runOK Then
 			If Not MsgLabel Is Nothing Then MsgLabel.Text = "Abfrage DGM " & DgmName
-			checkDGM = AN_getDgm(DgmName)
+			checkDGM = AN_getDgm(CivilDoc, DgmTrAct, DgmName)
 			If Not checkDGM Is Nothing Then
 				' Cut and fill statistics exist only for volume surfaces.
 				If checkDGM.IsVolumeSurface Then
@@ -740,6 +742,7 @@ Public Class ElviNor_CivilFunctions
 		If runOK Then
 			If Not MsgLabel Is Nothing Then MsgLabel.Text = "Rücksetzen der Aussenkanten"
 			actSurf = CType(checkDGM.AcadObject, clLand.AeccTinVolumeSurface)
+			If Not DgmTrAct Is Nothing Then DgmTrAct.Dispose() : DgmTrAct = Nothing
 			' Every existing boundary is removed so the statistics read below reflect only the
 			' single TEMP boundary added per polyline. Removing index 0 until the count is zero
 			' works because the remaining entries shift down.
@@ -809,9 +812,10 @@ Public Class ElviNor_CivilFunctions
 			Next
 		End If
 
+		If Not DgmTrAct Is Nothing Then DgmTrAct.Dispose() : DgmTrAct = Nothing
 		If Not MsgLabel Is Nothing Then MsgLabel.Text = "AN_getVolume fertig"
 
-		Return True
+		Return runOK
 	End Function
 	Private Shared Function getVolumeStr(ByRef Volume As Double, ByVal DezimalPlaces As Integer) As String
 		Dim newVolStr As String = Format(Volume, "0." & StrDup(DezimalPlaces, "0"))

@@ -362,7 +362,8 @@ Partial Public Class ElviNor_CivilFunctionsInternal_DgmOffset
             Dim NewFace As New AcDb.Face(pPnt1.Pnt, pPnt2.Pnt, pPnt3.Pnt, True, True, True, True)
             Dim NewCyl As New AcDb.Solid3d()
             Dim NewSweepOpt As New AcDb.SweepOptions()
-            NewCyl.CreateExtrudedSolid(NewFace, Me.Normal, NewSweepOpt)
+            NewCyl.CreateExtrudedSolid(NewFace, Me.Normal * Dist, NewSweepOpt)
+            NewFace.Dispose() : NewSweepOpt.Dispose()
             Return NewCyl
         End Function
 

@@ -32,7 +32,7 @@ Public Class ElviNor_Math
 
     ''' <summary>
     ''' Sums the change in direction from Pnt to each edge's endpoints, closing back to the first
-    ''' point, and reduces the sum into 0..2π.
+    ''' point, each change reduced into -π..π: the sum is ±2π inside and 0 outside.
     ''' </summary>
     Public Shared Function isPointInside2D(ByVal Pnt As Point2d, ByRef PolygonPnts As Point2dCollection) As Boolean
 
@@ -52,23 +52,24 @@ Public Class ElviNor_Math
 
             Dim Ang1 As Double = getAngle2D(Pnt, POint1)
             Dim Ang2 As Double = getAngle2D(Pnt, Point2)
+            Dim diffAng As Double = Ang2 - Ang1
+
+            While diffAng > Math.PI
+                'größer als 180 Grad
+                diffAng = diffAng - (2 * Math.PI)
+            End While
+            While diffAng < -Math.PI
+                'Kleiner als -180 Grad
+                diffAng = diffAng + (2 * Math.PI)
+            End While
 
             'Addieren
-            summeAngs += Ang2 - Ang1
+            summeAngs += diffAng
         Next
 
-        While summeAngs > (2 * Math.PI)
-            'größer als 360 Grad
-            summeAngs = summeAngs - (2 * Math.PI)
-        End While
-        While summeAngs < 0
-            'Kleiner als 0
-            summeAngs = summeAngs + (2 * Math.PI)
-        End While
-
-        ' True only when the reduced sum is within 0.00001 of zero.
-        If Math.Abs(summeAngs) < 0.00001 Then
-            'also 0 oder 360 grad -> Punkt ist ausßerhalb
+        ' Inside only when the sum is not within 0.00001 of zero.
+        If Math.Abs(summeAngs) > 0.00001 Then
+            'also 0 grad -> Punkt ist ausßerhalb, 360 grad -> innerhalb
             isPointInside = True
         End If
         Return isPointInside

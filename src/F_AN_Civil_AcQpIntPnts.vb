@@ -132,8 +132,10 @@ Public Class F_AN_Civil_AcQpIntPnts
                 bReturn = True
             Else
                 ' The placeholder keeps the box readable while it is disabled; a disabled group
-                ' box makes fillDgvPoints clear the grid instead of querying.
+                ' box makes fillDgvPoints clear the grid instead of querying, so it is disabled
+                ' before the placeholder is selected.
                 COMB_QpLinGruppen.Items.Add("<keine QP-Liniengruppen an Achse>")
+                COMB_QpLinGruppen.Enabled = False
                 COMB_QpLinGruppen.SelectedIndex = 0
                 bReturn = False
             End If
@@ -203,8 +205,9 @@ Public Class F_AN_Civil_AcQpIntPnts
         '
         If Not COMB_QpLinGruppen.Enabled Then
             ' No valid group is selected, so the grid is emptied and nothing is queried; the
-            ' return value stays False.
+            ' return value stays False, and the next refresh with a group queries again.
             DGV_Points.Rows.Clear()
+            pLastAchsName = ""
         Else
             '
             If COMB_CivilAchsen.Text <> pLastAchsName Then

@@ -209,7 +209,7 @@ Public Class F_AN_Civil_AcQpLabelCreate
         If Me.COMB_CivilAchsen.Text.Length = 0 Then
             AN_SendMessage("kein Achse angegeben", True)
 
-        ElseIf Me.COMB_QpLinGruppen.Text.Length = 0 Then
+        ElseIf Me.COMB_QpLinGruppen.Text.Length = 0 OrElse Not Me.COMB_QpLinGruppen.Enabled Then
             AN_SendMessage("keine Querprofilliniengruppe angegeben", True)
 
         ElseIf Me.COMB_CivilDGMs.Text.Length = 0 Then

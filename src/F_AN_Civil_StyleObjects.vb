@@ -216,13 +216,14 @@ Public Class F_AN_Civil_StyleObjects
 weiter:
     End Function
     ''' <summary>
-    ''' Same as above, but the match is read with Index as its single argument.
+    ''' Same as above, but only a match with a single Integer index counts, and it is read with
+    ''' Index as that argument.
     ''' </summary>
     Private Function getPropertyItem(ByRef Obj As Object, ByVal ItemName As String, ByVal Index As Integer) As Object
         Dim IAI As Object() = {Index}
         getPropertyItem = Nothing
         For Each PI As Reflection.PropertyInfo In Obj.GetType.GetProperties
-            If PI.Name.ToUpper = ItemName.ToUpper Then
+            If PI.Name.ToUpper = ItemName.ToUpper AndAlso PI.GetIndexParameters.Length = 1 AndAlso PI.GetIndexParameters(0).ParameterType.Equals(GetType(Integer)) Then
                 getPropertyItem = PI.GetValue(Obj, IAI)
                 GoTo weiter
             End If

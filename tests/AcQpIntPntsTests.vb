@@ -70,7 +70,7 @@ Public Class AcQpIntPntsTests
     End Sub
 
     <Fact>
-    Public Sub AxisWithoutGroupsEmptiesTheGridAndDisablesExport()
+    Public Sub AxisWithoutGroupsEmptiesTheGridAndDisablesExportUntilAnAxisWithGroupsIsChosen()
         Host.RunWithDialog(Of F_AN_Civil_AcQpIntPnts)("AN_Civil_AcQpIntPos",
             Sub(F)
                 F.COMB_CivilAchsen.SelectedItem = "A2"
@@ -78,6 +78,9 @@ Public Class AcQpIntPntsTests
                 Assert.Equal("<keine QP-Liniengruppen an Achse>", F.COMB_QpLinGruppen.Text)
                 Assert.Empty(Rows(F))
                 Assert.False(F.CMD_Export.Enabled)
+                F.COMB_CivilAchsen.SelectedItem = "A2"
+                Assert.Equal({"QP-0040|40,00|40,00|-50,00|"}, Rows(F))
+                Assert.True(F.CMD_Export.Enabled)
             End Sub)
     End Sub
 

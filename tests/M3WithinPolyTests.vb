@@ -31,9 +31,10 @@ Public Class M3WithinPolyTests
     <Fact>
     Public Sub BoundariesAreClearedBeforeAndAfter()
         Host.Open()
-        Dim Surface As AeccTinVolumeSurface = CType(ElviNor_CivilFunctions.AN_getDgm("MENGEN").AcadObject, AeccTinVolumeSurface)
+        Dim Surface As AeccTinVolumeSurface
         Dim Doc As Document = Application.DocumentManager.MdiActiveDocument
         Using Tr As Transaction = Doc.TransactionManager.StartTransaction()
+            Surface = CType(ElviNor_CivilFunctions.AN_getDgm(ElviNor_CivilFunctions.AN_getCivilDoc(), Tr, "MENGEN").AcadObject, AeccTinVolumeSurface)
             Dim ModelSpace As BlockTableRecord = ElviNor_AcadFunctions.AN_getModelSpace(Doc.Database, Tr, OpenMode.ForRead)
             For Each Id As ObjectId In ModelSpace
                 Dim Leftover As Polyline3d = TryCast(Tr.GetObject(Id, OpenMode.ForRead), Polyline3d)
@@ -44,6 +45,20 @@ Public Class M3WithinPolyTests
         Host.Capture(Sub() Added = CivilHost.Added(Sub() ElviNor_CivilFunctions.AN_getVolume("MENGEN", "Grenzen", Nothing, "MENGE", "ABTRAG", "AUFTRAG", "NETTO", 2)))
         Assert.Equal(Figures, Added)
         Assert.Equal(0, Surface.Boundaries.Count)
+    End Sub
+
+    <Fact>
+    Public Sub LayerWithoutPolylinesIsReportedAsAFailure()
+        Host.Open()
+        Dim Messages As String = Nothing
+        Dim Added As List(Of String) = Host.RunWithDialog(Of F_AN_Civil_M3WithinPoly)("AN_Civil_M3WithinPoly",
+            Sub(F)
+                F.COMB_LayerNames.SelectedItem = "Leer"
+                F.CMD_Start.PerformClick()
+            End Sub, Messages)
+        Assert.Empty(Added)
+        Assert.Contains("Keine Polylinien auf Layer 'Leer' gefunden", Messages)
+        Assert.Contains("Fehler bei der Auswertung der Flächen", Messages)
     End Sub
 
     <Fact>

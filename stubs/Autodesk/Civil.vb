@@ -145,6 +145,7 @@ Namespace Autodesk.Civil.Land.DatabaseServices
 
         Public ReadOnly Property IsVolumeSurface As Boolean
             Get
+                CheckOpen()
                 Return pIsVolumeSurface
             End Get
         End Property
@@ -184,6 +185,7 @@ Namespace Autodesk.Civil.Land.DatabaseServices
         End Function
         Public Overrides ReadOnly Property AcadObject As Object
             Get
+                CheckOpen()
                 ' Kept, so that its boundaries stay with the surface.
                 If pAcadObject Is Nothing Then
                     pAcadObject = If(IsVolumeSurface, New AECC.Interop.Land.AeccTinVolumeSurface(Me), New AECC.Interop.Land.AeccTinSurface(Me))

@@ -147,6 +147,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     Public Class Transaction
         Implements IDisposable
         Private ReadOnly pNewObjects As New List(Of DBObject)
+        Private ReadOnly pOpened As New List(Of DBObject)
         Private pCommitted As Boolean = False
 
         Public Function GetObject(ByVal Id As ObjectId, ByVal Mode As OpenMode) As DBObject
@@ -155,6 +156,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Function GetObject(ByVal Id As ObjectId, ByVal Mode As OpenMode, ByVal OpenErased As Boolean, ByVal ForceOpenOnLockedLayer As Boolean) As DBObject
             If Not Id.IsValid Then Throw New InvalidOperationException("eNullObjectId")
             If Id.IsErased AndAlso Not OpenErased Then Throw New InvalidOperationException("eWasErased")
+            Id.Obj.pOpenCount += 1
+            pOpened.Add(Id.Obj)
             Return Id.Obj
         End Function
         Public Sub AddNewlyCreatedDBObject(ByVal Obj As DBObject, ByVal Add As Boolean)
@@ -162,8 +165,17 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Sub
         Public Sub Commit()
             pCommitted = True
+            CloseOpened()
+        End Sub
+        ''' <summary>The objects opened in the transaction are closed when it ends.</summary>
+        Private Sub CloseOpened()
+            For Each Obj As DBObject In pOpened
+                Obj.pOpenCount -= 1
+            Next
+            pOpened.Clear()
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
+            CloseOpened()
             If pCommitted Then Return
             For Each Obj As DBObject In pNewObjects
                 Obj.pErased = True
@@ -178,6 +190,15 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend pDatabase As Database
         Friend pHandle As Long
         Friend pErased As Boolean
+        Friend pOpenCount As Integer
+
+        ''' <summary>An object outside the drawing has nothing to release here.</summary>
+        Public Sub Dispose()
+        End Sub
+        ''' <summary>Reading a drawing object once the transactions that opened it have ended throws.</summary>
+        Friend Sub CheckOpen()
+            If pDatabase IsNot Nothing AndAlso pOpenCount <= 0 Then Throw New InvalidOperationException("eNotOpenForRead")
+        End Sub
 
         Public ReadOnly Property ObjectId As ObjectId
             Get
@@ -366,6 +387,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     End Class
 
     Public Class SweepOptions
+        Public Sub Dispose()
+        End Sub
     End Class
 
     ''' <summary>A solid known by how it was made: the profile swept along a direction.</summary>
