@@ -115,31 +115,31 @@ Public Class F_AN_Civil_StyleObjects
                                 If PI.PropertyType.Name = "String" OrElse PI.PropertyType.Name = "Double" OrElse _
                                    PI.PropertyType.Name Like "Integer" OrElse PI.PropertyType.Name Like "Int??" OrElse _
                                    PI.PropertyType.Name = "Boolean" Then
-                                    Dim fahrebvcx = DestNodesColl.Add(PI.Name & " = " & objPValue.ToString())
+                                    DestNodesColl.Add(PI.Name & " = " & objPValue.ToString())
                                 ElseIf PI.PropertyType.Equals(GetType(Autodesk.AutoCAD.Colors.Color)) Then
-                                    Dim fahrebvcx1 = DestNodesColl.Add(PI.Name & " = " & objPValue.ToString())
+                                    DestNodesColl.Add(PI.Name & " = " & objPValue.ToString())
                                 ElseIf PI.PropertyType.Equals(GetType(Autodesk.AutoCAD.DatabaseServices.BlockTableRecord)) Then
                                     Debug.Print("")
                                 ElseIf PI.PropertyType.Equals(GetType(Autodesk.AutoCAD.DatabaseServices.ObjectId)) Then
-                                    Dim fahrebvcx1 As Autodesk.AutoCAD.DatabaseServices.ObjectId = objPValue
-                                    If fahrebvcx1.IsValid Then
+                                    Dim objId As Autodesk.AutoCAD.DatabaseServices.ObjectId = objPValue
+                                    If objId.IsValid Then
                                         Try
-                                            Dim objDbObj As Autodesk.AutoCAD.DatabaseServices.DBObject = TrAct.GetObject(objPValue, Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead)
+                                            Dim objDbObj As Autodesk.AutoCAD.DatabaseServices.DBObject = TrAct.GetObject(objId, Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead)
                                             ' The label uses the owner's type name, not the
                                             ' property name. For example, handle 42 gives "&h2A".
-                                            Dim TreeItem As TreeNode = DestNodesColl.Add(BaseObj.GetType.Name & " (Handle = &h" & Hex(CType(objPValue, Autodesk.AutoCAD.DatabaseServices.ObjectId).Handle.Value) & ")")
+                                            Dim TreeItem As TreeNode = DestNodesColl.Add(BaseObj.GetType.Name & " (Handle = &h" & Hex(objId.Handle.Value) & ")")
                                             Call Me.getDetails(objDbObj, TrAct, TreeItem.Nodes)
                                         Catch ex As System.Exception
                                             ' A failure while opening the object still leaves a
                                             ' placeholder node, so the property stays visible.
-                                            Dim Struifuz As TreeNode = DestNodesColl.Add(BaseObj.GetType.Name & " <nothing>")
+                                            DestNodesColl.Add(BaseObj.GetType.Name & " <nothing>")
                                         End Try
                                     Else
-                                        Dim Struifuz As TreeNode = DestNodesColl.Add(BaseObj.GetType.Name & " <nothing>")
+                                        DestNodesColl.Add(BaseObj.GetType.Name & " <nothing>")
                                     End If
 
                                 ElseIf TypeOf objPValue Is System.Collections.IEnumerable Then
-                                    Dim ColValueTreeIteam As TreeNode = DestNodesColl.Add(PI.Name)
+                                    Dim ColValueTreeItem As TreeNode = DestNodesColl.Add(PI.Name)
                                     For Each itemObj As Object In CType(objPValue, System.Collections.IEnumerable)
                                         Dim objDBObj As Object = Nothing
                                         ' ObjectId items are opened for read in the shared
@@ -158,16 +158,16 @@ Public Class F_AN_Civil_StyleObjects
                                             ItemName = objName.ToString()
                                         End If
 
-                                        Dim TreeItem As TreeNode = ColValueTreeIteam.Nodes.Add(ItemName)
+                                        Dim TreeItem As TreeNode = ColValueTreeItem.Nodes.Add(ItemName)
                                         Call Me.getDetails(objDBObj, TrAct, TreeItem.Nodes)
                                     Next
                                     LastOneIsCollection = True
                                 Else
-                                    Dim fahrebvcx1 = DestNodesColl.Add(PI.Name)
-                                    Call Me.getDetails(objPValue, TrAct, fahrebvcx1.Nodes)
+                                    Dim PropNode As TreeNode = DestNodesColl.Add(PI.Name)
+                                    Call Me.getDetails(objPValue, TrAct, PropNode.Nodes)
                                 End If
                             Else
-                                Dim Testii As TreeNode = DestNodesColl.Add(PI.Name & " <nothing>")
+                                DestNodesColl.Add(PI.Name & " <nothing>")
                             End If
                         Next
 
@@ -177,7 +177,6 @@ Public Class F_AN_Civil_StyleObjects
                         If oneIsCollection AndAlso Not LastOneIsCollection Then
                             'Collection handle
 
-                            Dim objcoll As Object = Nothing
                             Try
                                 ' If Count is zero, no items are added. An exception ends the
                                 ' walk, but the nodes added so far stay.
@@ -220,11 +219,11 @@ weiter:
     ''' Index as that argument.
     ''' </summary>
     Private Function getPropertyItem(ByRef Obj As Object, ByVal ItemName As String, ByVal Index As Integer) As Object
-        Dim IAI As Object() = {Index}
+        Dim IndexArgs As Object() = {Index}
         getPropertyItem = Nothing
         For Each PI As Reflection.PropertyInfo In Obj.GetType.GetProperties
             If PI.Name.ToUpper = ItemName.ToUpper AndAlso PI.GetIndexParameters.Length = 1 AndAlso PI.GetIndexParameters(0).ParameterType.Equals(GetType(Integer)) Then
-                getPropertyItem = PI.GetValue(Obj, IAI)
+                getPropertyItem = PI.GetValue(Obj, IndexArgs)
                 GoTo weiter
             End If
         Next
