@@ -115,15 +115,15 @@ Public Class F_AN_Civil_AcQpIntPnts
         '
         Try
             '
-            Dim mAchsName As String
+            Dim mQpLinGruppenName As String
             '
-            Dim ALGNames As Collection = AN_getQpLinGruppen_Names(AchsName)
+            Dim QpLinGruppenNames As Collection = AN_getQpLinGruppen_Names(AchsName)
             '
-            If Not ALGNames Is Nothing AndAlso ALGNames.Count > 0 Then
+            If Not QpLinGruppenNames Is Nothing AndAlso QpLinGruppenNames.Count > 0 Then
                 '
-                For Each mAchsName In ALGNames
-                    COMB_QpLinGruppen.Items.Add(mAchsName)
-                Next mAchsName
+                For Each mQpLinGruppenName In QpLinGruppenNames
+                    COMB_QpLinGruppen.Items.Add(mQpLinGruppenName)
+                Next mQpLinGruppenName
                 '
             End If
             '
@@ -162,15 +162,15 @@ Public Class F_AN_Civil_AcQpIntPnts
         '
         Try
             '
-            Dim mAchsName As String
+            Dim mLaengenschnittName As String
             '
             Dim LSTNames As Collection = AN_getLaengenschnitte_Names(AchsName)
             '
             If Not LSTNames Is Nothing AndAlso LSTNames.Count > 0 Then
                 '
-                For Each mAchsName In LSTNames
-                    COMB_LaengenSchnitte.Items.Add(mAchsName)
-                Next mAchsName
+                For Each mLaengenschnittName In LSTNames
+                    COMB_LaengenSchnitte.Items.Add(mLaengenschnittName)
+                Next mLaengenschnittName
                 '
             End If
             '
@@ -310,8 +310,8 @@ Public Class F_AN_Civil_AcQpIntPnts
     '========================================================================================================================
     '
     Private Sub ReduceToInteger_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_NumberOfDecimalplacesCoords.KeyPress, TXT_NumberOfDecimalplacesHeight.KeyPress
-        ' Only digits and backspace (ChrW(8)) pass; minus signs and separators are dropped.
-        If ("0123456789" & ChrW(8)).IndexOf(e.KeyChar) < 0 Then
+        ' Only digits and backspace pass; minus signs and separators are dropped.
+        If ("0123456789" & ControlChars.Back).IndexOf(e.KeyChar) < 0 Then
             e.Handled = True
         End If
     End Sub

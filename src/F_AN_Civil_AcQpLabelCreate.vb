@@ -5,7 +5,7 @@ Public Class F_AN_Civil_AcQpLabelCreate
     Private pLastAchsName As String = ""
     Private pLastQpLinienGruppeName As String = ""
 
-    Private Sub F_AN_Civil_AcQpIntPnts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub F_AN_Civil_AcQpLabelCreate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         fillStatBar()
 
         Dim bStatus As Boolean = True
@@ -23,7 +23,7 @@ Public Class F_AN_Civil_AcQpLabelCreate
     ' Dialogfensters
     '
     '-----------------------------------------------------------------------
-    Private Sub F_AN_Civil_AcQpIntPnts_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub F_AN_Civil_AcQpLabelCreate_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Einstellungen speichern
         '-------------------------------------------
