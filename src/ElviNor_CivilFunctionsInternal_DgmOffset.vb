@@ -104,9 +104,9 @@ Partial Public Class ElviNor_CivilFunctionsInternal_DgmOffset
             Next
 
 
-        Catch тех As System.Exception
+        Catch ex As System.Exception
             ' Reports every failure as a message instead of throwing, so the caller carries on.
-            ElviNor_AcadFunctions.AN_SendMessage("Unbekannter Fehler bei Normalen-Testausgabe" & vbNewLine & тех.Message, True)
+            ElviNor_AcadFunctions.AN_SendMessage("Unbekannter Fehler bei Normalen-Testausgabe" & vbNewLine & ex.Message, True)
         Finally
             If Not acDocLock Is Nothing Then
                 acDocLock.Dispose()
@@ -413,7 +413,7 @@ Partial Public Class ElviNor_CivilFunctionsInternal_DgmOffset
                     Ang1 = co.GetAngleTo(TestPnt.GetVectorTo(pPnt2.Pnt))
             End Select
 
-            getAng3D = (Ang1)
+            getAng3D = Ang1
         End Function
 
         Public Function getPointsAsCollection() As Point3dCollection

@@ -3,7 +3,7 @@ Imports System
 
 Public Class ElviNor_Math
 
-#Region "Drücke"
+#Region "Winkel"
     Public Shared Function getAngle2D(ByVal Pnt1 As Point3d, ByVal Pnt2 As Point3d) As Double
         Return getAngle2D(New Point2d(Pnt1.X, Pnt1.Y), New Point2d(Pnt2.X, Pnt2.Y))
     End Function
@@ -42,7 +42,7 @@ Public Class ElviNor_Math
         For i As Integer = 0 To PolygonPnts.Count - 1
             'Berechnenen ob innen oder außen
 
-            Dim POint1 As Point2d = PolygonPnts(i)
+            Dim Point1 As Point2d = PolygonPnts(i)
             Dim Point2 As Point2d
             If i < PolygonPnts.Count - 1 Then
                 Point2 = PolygonPnts(i + 1)
@@ -50,7 +50,7 @@ Public Class ElviNor_Math
                 Point2 = PolygonPnts(0)
             End If
 
-            Dim Ang1 As Double = getAngle2D(Pnt, POint1)
+            Dim Ang1 As Double = getAngle2D(Pnt, Point1)
             Dim Ang2 As Double = getAngle2D(Pnt, Point2)
             Dim diffAng As Double = Ang2 - Ang1
 
